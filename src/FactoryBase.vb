@@ -14,6 +14,7 @@ End Interface
 ''' The constructor argument becomes export metadata read through the composition interface.
 ''' </summary>
 <MetadataAttribute>
+<AttributeUsage(AttributeTargets.Class, AllowMultiple:=False)>
 Public Class BusinessClassAttribute
     Inherits ExportAttribute
     Implements IBusinessClassComposition
@@ -21,6 +22,7 @@ Public Class BusinessClassAttribute
     Private _targetType As Type
 
     Public Sub New(targetType As Type)
+        MyBase.New(GetType(IBusinessClass))
         _targetType = targetType
     End Sub
 
@@ -32,6 +34,7 @@ Public Class BusinessClassAttribute
 End Class
 
 <MetadataAttribute>
+<AttributeUsage(AttributeTargets.Class, AllowMultiple:=False)>
 Public Class BusinessServiceAttribute
     Inherits ExportAttribute
     Implements IBusinessServiceComposition
@@ -39,6 +42,7 @@ Public Class BusinessServiceAttribute
     Private _targetType As Type
 
     Public Sub New(targetType As Type)
+        MyBase.New(GetType(IBusinessService))
         _targetType = targetType
     End Sub
 
