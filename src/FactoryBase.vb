@@ -65,12 +65,12 @@ Public Class FactoryBase(Of T, TComposition As ITargetTypeProvider)
     Public Function GetItem(typeName As String) As T Implements IFactoryBase(Of T).GetItem
         ' Matches on Type.Name only, with no namespace, so two targets with the same short
         ' name collide and the first export wins.
-        Dim typs = _set.Where(Function(x) x.Metadata.TargetType.Name = typeName)
+        Dim matches = _set.Where(Function(x) x.Metadata.TargetType.Name = typeName)
         ' Nothing here is the default of T, which is Nothing for reference types, when no
         ' export targets the name.
-        If typs.Count = 0 Then Return Nothing
+        If matches.Count = 0 Then Return Nothing
         ' Only the matching part is created, through the Lazy value.
-        Return typs.First.Value
+        Return matches.First.Value
     End Function
 
 End Class
